@@ -16,7 +16,7 @@ Public Class form1
 
         ConnectToHID(Me)
     End Sub
-    Private Sub Form1_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs)
+    Private Sub Form1_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
 
         DisconnectFromHID()
     End Sub
