@@ -71,25 +71,25 @@ Public Class form1
 
     Private Sub LED1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LED1.CheckedChanged
         ' Mode codes 1 to 4 go in BufferOut(1); BufferOut(0) is never set and stays 0.
-        ' CheckedChanged also fires when this button loses its check, so each mode switch sends
-        ' two writes.
+        ' CheckedChanged also fires when this button loses its check, so only a checked button
+        ' sends its mode.
         BufferOut(1) = 1
-        hidWriteEx(VendorID, ProductID, BufferOut(0))
+        If LED1.Checked Then hidWriteEx(VendorID, ProductID, BufferOut(0))
     End Sub
 
     Private Sub LED2_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LED2.CheckedChanged
         BufferOut(1) = 2
-        hidWriteEx(VendorID, ProductID, BufferOut(0))
+        If LED2.Checked Then hidWriteEx(VendorID, ProductID, BufferOut(0))
     End Sub
 
     Private Sub Flasher_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Flasher.CheckedChanged
         BufferOut(1) = 3
-        hidWriteEx(VendorID, ProductID, BufferOut(0))
+        If Flasher.Checked Then hidWriteEx(VendorID, ProductID, BufferOut(0))
     End Sub
 
     Private Sub LEDsOFF_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LEDsOFF.CheckedChanged
         BufferOut(1) = 4
-        hidWriteEx(VendorID, ProductID, BufferOut(0))
+        If LEDsOFF.Checked Then hidWriteEx(VendorID, ProductID, BufferOut(0))
     End Sub
 
     Public Sub OnChanged()

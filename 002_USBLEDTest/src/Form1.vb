@@ -39,25 +39,24 @@ Public Class form1
     'Control LED1
     Private Sub LED1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LED1.CheckedChanged
         ' Only index 1 is ever set, so BufferOut(0) stays 0 as the report ID. Unchecking also
-        ' raises CheckedChanged, so switching options runs two of these handlers and sends two
-        ' commands.
+        ' raises CheckedChanged, so only the option being checked sends its command.
         BufferOut(1) = 1
-        hidWriteEx(VendorID, ProductID, BufferOut(0))
+        If LED1.Checked Then hidWriteEx(VendorID, ProductID, BufferOut(0))
     End Sub
     'Control LED2
     Private Sub LED2_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LED2.CheckedChanged
         BufferOut(1) = 2
-        hidWriteEx(VendorID, ProductID, BufferOut(0))
+        If LED2.Checked Then hidWriteEx(VendorID, ProductID, BufferOut(0))
     End Sub
     'Control Flasher
     Private Sub Flasher_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Flasher.CheckedChanged
         BufferOut(1) = 3
-        hidWriteEx(VendorID, ProductID, BufferOut(0))
+        If Flasher.Checked Then hidWriteEx(VendorID, ProductID, BufferOut(0))
     End Sub
     'Control LEDsOFF
     Private Sub LEDsOFF_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LEDsOFF.CheckedChanged
         BufferOut(1) = 4
-        hidWriteEx(VendorID, ProductID, BufferOut(0))
+        If LEDsOFF.Checked Then hidWriteEx(VendorID, ProductID, BufferOut(0))
     End Sub
 
     'callback for Changed
