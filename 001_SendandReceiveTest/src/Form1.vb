@@ -93,7 +93,6 @@ Public Class form1
     End Sub
 
     Public Sub OnChanged()
-        Dim Handle As Integer = hidGetHandle(VendorID, ProductID)
         hidSetReadNotify(hidGetHandle(VendorID, ProductID), True)
     End Sub
 

@@ -61,8 +61,6 @@ Public Class form1
 
     'callback for Changed
     Sub OnChanged()
-        Dim h As Integer
-        h = hidGetHandle(VendorID, ProductID)
         hidSetReadNotify(hidGetHandle(VendorID, ProductID), True)
     End Sub
 
